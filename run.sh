@@ -10,7 +10,7 @@ service postgresql start
 sql() { su postgres -c "psql -tAc \"$1\""; }
 [ "$(sql "SELECT 1 FROM pg_roles WHERE rolname = 'cssd'")" = 1 ] || sql "CREATE ROLE cssd LOGIN PASSWORD 'cssd'"
 [ "$(sql "SELECT 1 FROM pg_database WHERE datname = 'cssd'")" = 1 ] || sql "CREATE DATABASE cssd OWNER cssd"
-PGPASSWORD=cssd psql -h 127.0.0.1 -U cssd -d cssd -q -f db/schema.sql
+PGPASSWORD=cssd PGOPTIONS="-c client_min_messages=warning" psql -h 127.0.0.1 -U cssd -d cssd -q -f db/schema.sql
 
 mkdir -p .run/nginx/logs .run/nginx/tmp
 chmod 777 .run/nginx/tmp
@@ -22,7 +22,7 @@ nginx -p "$top/.run/nginx/" -c "$top/nginx.conf"
 
 address=http://127.0.0.1:8080/CSSD/CSSDprocessEnd.aspx
 for i in $(seq 60); do
-    curl -s -o /dev/null "$address" && break
+    curl -sf -o /dev/null "$address" && break
     sleep 1
 done
 echo "The page: $address"

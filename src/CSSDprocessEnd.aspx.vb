@@ -50,7 +50,7 @@ Partial Class CSSD_CSSDprocessEnd
                                 RunScript("makeasdisable();", False)
                             Else
                                 RunScript("ShowError('Warning','Unable to filter primary details to update process status');", False)
-                                RunScript("$('#DivRightCloseButton').click();", False)
+                                RunScript("$('#DivRightCloseButton').click();", True)
                             End If
                         End If
                         ' Leaving here keeps searchActivation from switching the page back to the

@@ -2,7 +2,6 @@ Imports System.Configuration
 Imports System.IO
 Imports System.Net
 Imports System.Text.RegularExpressions
-Imports System.Web
 
 ''' <summary>
 ''' Uses the started site as a browser does: one session cookie, and each post sends the form's
@@ -24,7 +23,7 @@ Public Class PageClient
         For i As Integer = 0 To nameValues.Length - 1 Step 2
             fields(nameValues(i)) = nameValues(i + 1)
         Next
-        Dim body As String = String.Join("&", fields.Select(Function(f) HttpUtility.UrlEncode(f.Key) & "=" & HttpUtility.UrlEncode(f.Value)))
+        Dim body As String = String.Join("&", fields.Select(Function(f) Uri.EscapeDataString(f.Key) & "=" & Uri.EscapeDataString(f.Value)))
         Return Send(WebRequest.CreateHttp(Address), body)
     End Function
 
@@ -59,7 +58,7 @@ Public Class PageClient
 
     Private Shared Function Attribute(tag As String, name As String) As String
         Dim m As Match = Regex.Match(tag, "\b" & name & "=""([^""]*)""")
-        Return If(m.Success, HttpUtility.HtmlDecode(m.Groups(1).Value), Nothing)
+        Return If(m.Success, WebUtility.HtmlDecode(m.Groups(1).Value), Nothing)
     End Function
 
     ''' <summary>The value of an input by its id; Nothing when the page did not render it.</summary>

@@ -29,7 +29,8 @@ Public Class PageTests
             p.Add(82002, "OpenMachine", #12/1/2026 9:00#, 0, "OB82002", #1/2/2028#)
             Dim page As New PageClient()
             page.Get()
-            Assert.Contains(82001L, page.GridSerials)
+            Dim notEnded As String = CStr(TestProcesses.Scalar("SELECT string_agg(serial::text, ',' ORDER BY serial) FROM (SELECT serial FROM cssdprocessstarthdr WHERE coalesce(stc_batchno, '') = '' OR std_expirydate IS NULL ORDER BY serial LIMIT 19) s"))
+            Assert.Equal(notEnded, String.Join(",", page.GridSerials))
             Assert.DoesNotContain(82002L, page.GridSerials)
             Assert.Equal("", page.Value("txtStrlznMchnSearch"))
             Assert.Null(page.Value("txtBatchNo"))
@@ -77,10 +78,10 @@ Public Class PageTests
     <Fact>
     Public Sub EditShowsTheProcessInTheEntryView()
         Using p As New TestProcesses()
-            p.Add(82201, "EditMachine", #12/5/2026 9:00#, 0, "EB82201", #3/9/2027#)
+            p.Add(82201, "EditMachine", #12/5/2026 9:00#, 982201, "EB82201", #3/9/2027#)
             Dim page As PageClient = Edit(82201)
-            Assert.Equal({"EditMachine", "05/12/2026", "09:00", "Tester EditMachine", "82201", "EB82201", "09/03/2027", "05/12/2026 10:30 AM", "0 / 0"},
-                         {"txtStrlznMchn", "txtDate", "txtTimeSlot", "txtProcessedBy", "txtDocNo", "txtBatchNo", "txtExpiryDate", "txtrealEndTime", "txtStPressure"}.Select(AddressOf page.Value))
+            Assert.Equal({"EditMachine", "05/12/2026", "09:00", "Tester EditMachine", "82201", "EB82201", "09/03/2027", "05/12/2026 10:30 AM", "0 / 0", "982201"},
+                         {"txtStrlznMchn", "txtDate", "txtTimeSlot", "txtProcessedBy", "txtDocNo", "txtBatchNo", "txtExpiryDate", "txtrealEndTime", "txtStPressure", "hdnAppointmentNo"}.Select(AddressOf page.Value))
             Assert.Equal(2, Regex.Matches(page.Html, "name=""rptItemSelection\$ctl\d+\$hidItemCode""").Count)
             Assert.Contains("KF82201", page.Html)
             Assert.Contains("Drawpicker();", page.Scripts)
@@ -102,7 +103,8 @@ Public Class PageTests
             page = New PageClient()
             page.Get("?FromAppointment=yes&appmnt=982309")
             Assert.Contains("ShowError('Warning','Unable to filter primary details to update process status');", page.Scripts)
-            Assert.Contains("$('#DivRightCloseButton').click();", page.Scripts)
+            ' The close button exists, with its click bound, only once the document is ready.
+            Assert.Contains("$(document).ready(function() {   $('#DivRightCloseButton').click();});", page.Scripts)
         End Using
     End Sub
 
