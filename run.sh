@@ -14,7 +14,7 @@ PGPASSWORD=cssd PGOPTIONS="-c client_min_messages=warning" psql -h 127.0.0.1 -U 
 
 mkdir -p .run/nginx/logs .run/nginx/tmp
 chmod 777 .run/nginx/tmp
-pkill -f "fastcgi-mono-server4.exe /applications=/:$top/src" || true
+pkill -f "fastcgi-mono-server4.exe .*/socket=tcp:127.0.0.1:9000" || true
 [ -f .run/nginx/nginx.pid ] && kill "$(cat .run/nginx/nginx.pid)" 2>/dev/null || true
 sleep 1
 nohup fastcgi-mono-server4 "/applications=/:$top/src" /socket=tcp:127.0.0.1:9000 > .run/fastcgi.log 2>&1 &
