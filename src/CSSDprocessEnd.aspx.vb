@@ -419,9 +419,9 @@ Partial Class CSSD_CSSDprocessEnd
                     Exit Sub
                 End If
 
-                If txtDate.Value = "" Then
+                If txtExpiryDate.Value = "" Then
                     RunScript("ShowError('Warning','Expiry date cannot be blank');")
-                    txtDate.Focus()
+                    txtExpiryDate.Focus()
                     Exit Sub
                 End If
                 Dim batchno As New HtmlInputText
@@ -444,8 +444,6 @@ Partial Class CSSD_CSSDprocessEnd
                 End If
                 ' Today plus the grace days. Non-numeric or empty grace text gives 0 through Val.
                 gracePeriodDate = Now.Date.AddDays(Val(Trim(hdnGracePeriod.Value)))
-                ' An empty expiry leaves dtExpire at DateTime.MinValue, which is always earlier
-                ' than gracePeriodDate, so it is rejected below.
                 If txtExpiryDate.Value <> "" Then
                     If Not objGen.ConvertToDate(txtExpiryDate.Value, dtExpire, "dd/MM/yyyy") Then
                         ' Thrown so the inner Catch shows this message and logs it.
@@ -485,7 +483,9 @@ Partial Class CSSD_CSSDprocessEnd
                 ' A blank real end time is passed as DateTime.MinValue.
                 Dim endt As DateTime = Nothing
                 If txtrealEndTime.Value <> "" Then
-                    objGen.ConvertToDate(txtrealEndTime.Value.Trim(), endt, "dd/MM/yyyy hh:mm tt")
+                    If Not objGen.ConvertToDate(txtrealEndTime.Value.Trim(), endt, "dd/MM/yyyy hh:mm tt") Then
+                        Throw New Exception("Invalid real end time")
+                    End If
                 Else
                     endt = Nothing
                 End If

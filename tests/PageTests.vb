@@ -129,6 +129,7 @@ Public Class PageTests
             p.Add(82502, "CheckMachine", #12/8/2026 9:00#, 0, "DUP82502", #1/2/2028#)
             For Each check As String() In {
                     ({"", Expiry, "Batch No. cannot be blank"}),
+                    ({"NEW82501", "", "Expiry date cannot be blank"}),
                     ({"DUP82502", Expiry, "Batch duplication"}),
                     ({"NEW82501", DateTime.Today.AddDays(-1).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture), "Invalid expiry date"}),
                     ({"NEW82501", "2028-01-02", "Invalid Transaction Date"})}
@@ -138,11 +139,11 @@ Public Class PageTests
                 Assert.Equal(DBNull.Value, TestProcesses.Scalar("SELECT stc_batchno FROM cssdprocessstarthdr WHERE serial = 82501"))
             Next
 
-            ' Without a schedule date (after Cancel) nothing is saved either.
-            Dim cleared As PageClient = Edit(82501)
-            cleared.Post("__EVENTTARGET", "cmdCancel")
-            cleared.Post("txtBatchNo", "NEW82501", "txtExpiryDate", Expiry, "cmdSave", "Save[Alt+S]")
-            Assert.Contains("ShowError('Warning','Expiry date cannot be blank');", cleared.Scripts)
+            ' An end time in another form than the picker's is refused, not saved as none.
+            Dim badEnd As PageClient = Edit(82501)
+            badEnd.Post("txtBatchNo", "NEW82501", "txtExpiryDate", Expiry, "txtrealEndTime", "08/12/2026 13:45", "cmdSave", "Save[Alt+S]")
+            Assert.Contains("ShowError('Warning','Invalid real end time');", badEnd.Scripts)
+            Assert.Equal(DBNull.Value, TestProcesses.Scalar("SELECT stc_batchno FROM cssdprocessstarthdr WHERE serial = 82501"))
 
             ' A process saved again with its own batch is not a duplicate.
             Dim again As PageClient = Edit(82502)
