@@ -901,7 +901,7 @@ Namespace ASP
             list.ID = "DRPserachDataViewStatus"
             Dim attrs As IAttributeAccessor = list
             attrs.SetAttribute("style", "width: 80%;")
-            list.TabIndex = CShort(19)
+            list.TabIndex = 19
             ' A size of 1 keeps the list a single-line drop-down rather than a list box.
             attrs.SetAttribute("size", "1")
             list.ForeColor = System.Drawing.Color.Navy
@@ -918,7 +918,7 @@ Namespace ASP
             CType(btn, IAttributeAccessor).SetAttribute("Style", "cursor: pointer;")
             btn.ID = "btnSearch"
             btn.CssClass = "NewButton"
-            btn.TabIndex = CShort(20)
+            btn.TabIndex = 20
             btn.Text = "Search[Alt+R]"
             Return btn
         End Function
@@ -934,7 +934,7 @@ Namespace ASP
             ' An invisible control is not rendered at all. Client script cannot find this button,
             ' and it cannot post back until server code sets Visible to True.
             btn.Visible = False
-            btn.TabIndex = CShort(21)
+            btn.TabIndex = 21
             btn.Text = "Close"
             Return btn
         End Function
@@ -1089,7 +1089,7 @@ Namespace ASP
             ' CDate throws InvalidCastException when ScheduledDate is DBNull or cannot be read as
             ' a date, which stops binding of the whole grid. The output puts the day first, and
             ' "/" prints as the current culture's date separator.
-            target.Text = Convert.ToString(CDate(dataItem("ScheduledDate")).ToString("dd/MM/yyyy"), CultureInfo.CurrentCulture)
+            target.Text = CDate(dataItem("ScheduledDate")).ToString("dd/MM/yyyy")
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
@@ -1555,7 +1555,7 @@ Namespace ASP
             ' Positive tab indexes are visited in ascending order before elements without one.
             ' That gives entry fields 1 to 5, footer buttons 9 to 12, then search fields and
             ' buttons 13 to 21, whatever their place on the page.
-            btn.TabIndex = CShort(9)
+            btn.TabIndex = 9
             btn.CssClass = "NewButton"
             Return btn
         End Function
@@ -1567,7 +1567,7 @@ Namespace ASP
             btn.ApplyStyleSheetSkin(Me)
             btn.ID = "cmdCancel"
             CType(btn, IAttributeAccessor).SetAttribute("Style", "width: 100px; cursor: pointer;")
-            btn.TabIndex = CShort(10)
+            btn.TabIndex = 10
             btn.Text = "Cancel"
             btn.CssClass = "NewButton"
             ' With UseSubmitBehavior off, the button renders as a plain button that posts back
@@ -1584,7 +1584,7 @@ Namespace ASP
             btn.ApplyStyleSheetSkin(Me)
             btn.ID = "cmdLabelPrinting"
             CType(btn, IAttributeAccessor).SetAttribute("Style", "width: 100px; cursor: pointer;")
-            btn.TabIndex = CShort(11)
+            btn.TabIndex = 11
             btn.Text = "Label Printing"
             btn.CssClass = "NewButton"
             btn.UseSubmitBehavior = False
@@ -1601,7 +1601,7 @@ Namespace ASP
             CType(btn, IAttributeAccessor).SetAttribute("Style", "width: 100px;height:30px; cursor: pointer;")
             ' This button shares tab index 11 with Label Printing, so the one that comes first in
             ' the markup is visited first.
-            btn.TabIndex = CShort(11)
+            btn.TabIndex = 11
             btn.Text = "Search[Alt+R]"
             btn.CssClass = "NewButton"
             btn.UseSubmitBehavior = False
@@ -1617,7 +1617,7 @@ Namespace ASP
             CType(btn, IAttributeAccessor).SetAttribute("Style", "width: 100px;height:30px; cursor: pointer;")
             btn.AccessKey = "O"
             btn.Text = "Close[Alt+O]"
-            btn.TabIndex = CShort(12)
+            btn.TabIndex = 12
             btn.CssClass = "NewButton"
             btn.UseSubmitBehavior = False
             Return btn
