@@ -138,7 +138,7 @@ Partial Class CSSD_CSSDprocessEnd
             ViewState("statusBaseControl") = ""
             DataEntryVisible() 'if we want to change it to display search or view mode
             Dim cssd As New CssdBLL
-            Dim isOK As Boolean = FillRepeater
+            FillRepeater()
             txtDocNo.Value = cssd.NextDocNo(5)
             RunScript("$('#txtStrlznMchn').focus();$('#divDictionary').hide();")
         Catch ex As Exception
@@ -472,10 +472,10 @@ Partial Class CSSD_CSSDprocessEnd
 
                 ' Each rendered row gives one kit, made of its item code and its batch.
                 With rptItemSelection
-                    For K3 As Integer = 0 To rptItemSelection.Items.Count() - 1
+                    For i As Integer = 0 To rptItemSelection.Items.Count() - 1
                         Dim SterilizedKits As CSSDSterilizedKits = New CSSDSterilizedKits
-                        SterilizedKits.Item = DirectCast(.Items(K3).FindControl("hidItemCode"), HtmlInputHidden).Value
-                        SterilizedKits.Batch = DirectCast(.Items(K3).FindControl("hidBatch"), HtmlInputHidden).Value
+                        SterilizedKits.Item = DirectCast(.Items(i).FindControl("hidItemCode"), HtmlInputHidden).Value
+                        SterilizedKits.Batch = DirectCast(.Items(i).FindControl("hidBatch"), HtmlInputHidden).Value
                         listCssdSterilizedKits.Add(SterilizedKits)
                     Next
                 End With
@@ -612,11 +612,11 @@ Partial Class CSSD_CSSDprocessEnd
                     Dim s As String = String.Format("{0} {1}", txtDateSearch.Value, txtTimeSlotSearch.Value)
                     ' en-GB parsing reads the day first, in line with the dd/MM/yyyy format used
                     ' for the date field.
-                    Dim dateString_ As DateTime = Convert.ToDateTime(s, System.Globalization.CultureInfo.CreateSpecificCulture("en-GB").DateTimeFormat)
-                    Dim dateEndString As DateTime = dateString_.AddMinutes(Val(hidTxtDuration.Value))
+                    Dim slotStart As DateTime = Convert.ToDateTime(s, System.Globalization.CultureInfo.CreateSpecificCulture("en-GB").DateTimeFormat)
+                    Dim slotEnd As DateTime = slotStart.AddMinutes(Val(hidTxtDuration.Value))
 
-                    Dim difference As TimeSpan = dateEndString - dateString_
-                    Dim totalMinutesDi As Integer = difference.TotalMinutes
+                    Dim difference As TimeSpan = slotEnd - slotStart
+                    Dim totalMinutes As Integer = difference.TotalMinutes
                 End If
             End If
 
